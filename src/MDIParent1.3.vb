@@ -221,10 +221,10 @@ Partial Public Class MDIParent1
         End If
         ' Mid is 1-based and LastIndexOf is 0-based, hence the +2. The name is cut at the first
         ' dot. For example, "C:\P\Panel.v2.tpt" gives "Panel".
-        NomeProgetto = (Mid(FileProject, FileProject.LastIndexOf("\") + 2))
+        NomeProgetto = (Mid(FileProject, FileProject.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2))
         NomeProgetto = Mid(NomeProgetto, 1, InStr(NomeProgetto, ".", vbTextCompare) - 1)
         ' DirSave has no trailing backslash, for example "C:\P". Callers append "\" themselves.
-        DirSave = Mid(FileProject, 1, FileProject.LastIndexOf("\"))
+        DirSave = Mid(FileProject, 1, FileProject.LastIndexOf(IO.Path.DirectorySeparatorChar))
         NewProject = False
         OpenFileCONFIG(NewProject, "")
         ImpostaComponenti()
@@ -264,7 +264,7 @@ Partial Public Class MDIParent1
         ' CurrentUserApplicationData ends in a version folder. Dropping the last segment keeps the
         ' .ini in the product folder, which every version shares.
         Dim PP As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
-        PP = PP.Substring(0, PP.LastIndexOf("\"))
+        PP = PP.Substring(0, PP.LastIndexOf(IO.Path.DirectorySeparatorChar))
         My.Computer.FileSystem.WriteAllText(PP + "\" + My.Application.Info.ProductName + ".ini", LanguageSel, False)
 
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class MDIParent1
             ' Any file in the Image folder that ArrImmagini does not list is deleted from disk
             ' before zipping.
             For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
-                Dim nfold = Mid(x, x.LastIndexOf("\") + 2)
+                Dim nfold = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
                 If Not ArrImmagini.Contains(nfold) Then
                     File.Delete(x)
                 End If
@@ -351,7 +351,7 @@ Partial Public Class MDIParent1
                 Exit Sub
             End If
             For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
-                Dim nfold = Mid(x, x.LastIndexOf("\") + 2)
+                Dim nfold = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
                 If Not ArrImmagini.Contains(nfold) Then
                     File.Delete(x)
                 End If
@@ -361,9 +361,9 @@ Partial Public Class MDIParent1
             ' The name and folder change only after zipping, so a later plain Save writes to the
             ' newly chosen file.
             NomeProgetto = Nothing
-            NomeProgetto = (Mid(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf("\") + 2))
+            NomeProgetto = (Mid(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2))
             NomeProgetto = Mid(NomeProgetto, 1, InStr(NomeProgetto, ".", vbTextCompare) - 1)
-            DirSave = (Mid(SaveFileDialog1.FileName, 1, SaveFileDialog1.FileName.LastIndexOf("\")))
+            DirSave = (Mid(SaveFileDialog1.FileName, 1, SaveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar)))
             ChangeProject = False
             NewProject = False
             PopolaTreewiew(TypeFunction)

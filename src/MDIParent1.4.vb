@@ -534,12 +534,12 @@ Partial Public Class MDIParent1
         PathImage = AppPacth_CONFIG & "\Image\"
 
         ' Copying overwrites any file of the same name already in the Image folder.
-        System.IO.File.Copy(myStream.Name, PathImage & Mid(myStream.Name, myStream.Name.LastIndexOf("\") + 1), True)
+        System.IO.File.Copy(myStream.Name, PathImage & Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1), True)
         ' LastIndexOf is zero-based and Mid is one-based, so +2 starts just after the last
         ' backslash. "C:\a\b.png" gives index 4 and Mid from 6, i.e. "b.png".
-        ArrImmagini(MyInfoPage.NRif - 1) = Mid(myStream.Name, myStream.Name.LastIndexOf("\") + 2)
+        ArrImmagini(MyInfoPage.NRif - 1) = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
 
-        GroupBox1.Text = Mid(myStream.Name, myStream.Name.LastIndexOf("\") + 2)
+        GroupBox1.Text = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
 
 
         Arr = Nothing
@@ -562,7 +562,7 @@ Partial Public Class MDIParent1
             myFullPathFile = Arr(IndexRow).Split(";")
             If myFullPathFile(0) = Val(NRif) Then
                 TestImage = True
-                myFullPathFile(1) = Mid(myStream.Name, myStream.Name.LastIndexOf("\") + 2)
+                myFullPathFile(1) = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
                 Arr(IndexRow) = myFullPathFile(0) & ";" & myFullPathFile(1) & ";" & myFullPathFile(2)
                 Exit For
             End If
@@ -571,7 +571,7 @@ Partial Public Class MDIParent1
         ' When no row matches, a new row is appended with an empty third column.
         If TestImage = False Then
             ReDim Preserve Arr(Arr.Count)
-            Arr(Arr.Count - 1) = NRif & ";" & Mid(myStream.Name, myStream.Name.LastIndexOf("\") + 2) & ";"
+            Arr(Arr.Count - 1) = NRif & ";" & Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2) & ";"
         End If
         IO.File.WriteAllLines(StrUnCompres, Arr, System.Text.Encoding.Default)
 

@@ -360,6 +360,28 @@ Partial Public Class MDIParent1
 
     End Sub
 
+    ''' <summary>
+    ''' Shows what a loaded project needs and sets one touch-language and one reference button for
+    ''' each language of MessWSW0269.csv, captioned from "1"; the buttons past the last language are
+    ''' hidden.
+    ''' </summary>
+    Private Sub ImpostaComponenti()
+
+        GroupBox1.Visible = True
+        GroupBox2.Visible = True
+        GroupBox3.Visible = True
+        GroupBox5.Visible = True
+        TastoLINGUA = New System.Collections.ObjectModel.Collection(Of Button)({ButtonT1, ButtonT2, ButtonT3, ButtonT4, ButtonT5, ButtonT6, ButtonT7, ButtonT8, ButtonT9, ButtonT10})
+        TastoLINGUAR = New System.Collections.ObjectModel.Collection(Of Button)({ButtonR1, ButtonR2, ButtonR3, ButtonR4, ButtonR5, ButtonR6, ButtonR7, ButtonR8, ButtonR9, ButtonR10})
+        For t As Integer = 0 To TastoLINGUA.Count - 1
+            TastoLINGUA(t).Text = t + 1
+            TastoLINGUAR(t).Text = t + 1
+            TastoLINGUA(t).Visible = t < LanguageT.Count
+            TastoLINGUAR(t).Visible = t < LanguageT.Count
+        Next
+
+    End Sub
+
     Private Sub ViewAnteprima()
 
         ' Callers set PictureBox2 visible before calling, otherwise no preview is drawn.

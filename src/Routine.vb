@@ -148,11 +148,11 @@ Module Routine
                 ' Mid is 1-based while LastIndexOf is 0-based, so the name keeps its leading
                 ' backslash: for "C:\D\a.csv" LastIndexOf gives 4 and Mid(…, 5) gives "\a.csv".
                 ' That is why no separator is added before FileName in the copy target.
-                FileName = Mid(strLine, strLine.LastIndexOf("\") + 1)
+                FileName = Mid(strLine, strLine.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 File.Copy(strLine, Variabili.DirIni & "\ProgettoTMP\Config" & FileName, True)
             Next
             For Each strLine In System.IO.Directory.GetFiles(Variabili.AppPacth_CONFIG & "\Image")
-                FileName = Mid(strLine, strLine.LastIndexOf("\") + 1)
+                FileName = Mid(strLine, strLine.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 File.Copy(strLine, Variabili.DirIni & "\ProgettoTMP\Image" & FileName, True)
             Next
 
@@ -320,7 +320,7 @@ Module Routine
             Dim ItLingua As Integer = 0
             Dim strFilePath As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
             ' Drops the last folder of the per-user application data path.
-            strFilePath = strFilePath.Substring(0, strFilePath.LastIndexOf("\"))
+            strFilePath = strFilePath.Substring(0, strFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
             ' Without the per-user ini the first menu language is applied.
             If Not File.Exists(strFilePath & "\" & My.Application.Info.ProductName & ".ini") Then
@@ -360,6 +360,27 @@ Module Routine
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Fills the Lingua menu with one item per language column of Language.csv: its text the
+    ''' column's header, its Tag the language's index, disabled where the header is empty.
+    ''' </summary>
+    Function lingue() As List(Of ToolStripMenuItem)
+        Dim Voci As New List(Of ToolStripMenuItem)
+        For Num As Integer = 0 To Language.Count - 1
+            Dim Voce As New ToolStripMenuItem
+            Voce.Tag = Num
+            If Language(Num).Message Is Nothing Then
+                Voce.Enabled = False
+            Else
+                Voce.Text = Language(Num).Message(0)
+            End If
+            AddHandler Voce.Click, AddressOf MDIParent1.Lingua_Click
+            Voci.Add(Voce)
+        Next
+        MDIParent1.Lingua.DropDownItems.AddRange(Voci.ToArray())
+        Return Voci
+    End Function
 
     Sub PopolaTreewiew(ByVal TypeFunction As Object)
 

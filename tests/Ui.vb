@@ -1,0 +1,105 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+''' <summary>
+''' Runs the tests on one UI thread, as the program runs, and answers its modal windows.
+''' </summary>
+Module Ui
+    Private ReadOnly Jobs As New BlockingCollection(Of Action)
+    Private ReadOnly Worker As Thread = StartWorker()
+
+    Private Function StartWorker() As Thread
+        Dim Worker As New Thread(Sub()
+                                     For Each Job As Action In Jobs.GetConsumingEnumerable()
+                                         Job()
+                                     Next
+                                 End Sub)
+        Worker.SetApartmentState(ApartmentState.STA)
+        Worker.IsBackground = True
+        Worker.Start()
+        Return Worker
+    End Function
+
+    ''' <summary>
+    ''' Runs a test's body on the UI thread and throws again what it threw.
+    ''' </summary>
+    Sub Run(ByVal Body As Action)
+        Dim Failure As Exception = Nothing
+        Using Done As New ManualResetEventSlim()
+            Jobs.Add(Sub()
+                         Try
+                             Body()
+                         Catch ex As Exception
+                             Failure = ex
+                         End Try
+                         Done.Set()
+                     End Sub)
+            If Not Done.Wait(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("The UI thread is stuck")
+        End Using
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Runs Body while a timer answers each modal window once it shows: a file dialog takes the
+    ''' next of Files (Cancel once none is left), a message box the next of Answers (OK once none is
+    ''' left). Returns the message boxes' titles.
+    ''' </summary>
+    Function Answering(ByVal Body As Action, Optional ByVal Files() As String = Nothing, Optional ByVal Answers() As DialogResult = Nothing) As List(Of String)
+        Dim Titles As New List(Of String)
+        Dim Seen As New HashSet(Of Form)
+        Dim FileQueue As New Queue(Of String)(If(Files, {}))
+        Dim AnswerQueue As New Queue(Of DialogResult)(If(Answers, {}))
+        Dim Tick As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler Tick.Tick, Sub()
+                                  For Each Modal As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal And f.Visible).ToList()
+                                      If Not Seen.Add(Modal) Then Continue For
+                                      If Modal.GetType().Name = "MessageBoxForm" Then
+                                          Titles.Add(Modal.Text)
+                                          Modal.DialogResult = If(AnswerQueue.Count > 0, AnswerQueue.Dequeue(), DialogResult.OK)
+                                      ElseIf FileQueue.Count = 0 Then
+                                          Modal.DialogResult = DialogResult.Cancel
+                                      Else
+                                          Dim Dialog As Object = Field(Modal, "owner")
+                                          CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = FileQueue.Dequeue()
+                                          CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
+                                      End If
+                                  Next
+                              End Sub
+        Tick.Start()
+        Try
+            Body()
+        Finally
+            Tick.Dispose()
+        End Try
+        Return Titles
+    End Function
+
+    Private Function Field(ByVal Owner As Object, ByVal Name As String) As Object
+        Dim Type As Type = Owner.GetType()
+        Do Until Type.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing
+            Type = Type.BaseType
+        Loop
+        Return Type.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Owner)
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's event as a user's action does, through its protected On... method.
+    ''' </summary>
+    Sub Raise(ByVal Target As Control, ByVal Method As String, ByVal Args As EventArgs)
+        Target.GetType().GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {Args.GetType()}, Nothing).Invoke(Target, {Args})
+    End Sub
+
+    ''' <summary>
+    ''' Pumps the message loop until Condition holds, for what the program does from its timers.
+    ''' </summary>
+    Sub PumpUntil(ByVal Condition As Func(Of Boolean))
+        Dim Clock As Stopwatch = Stopwatch.StartNew()
+        Do Until Condition()
+            If Clock.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException("Condition never held")
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
+End Module
