@@ -25,13 +25,15 @@ Module Program
     End Function
 
     ''' <summary>
-    ''' Closes the main window with nothing unsaved, which removes the working folder.
+    ''' Closes every window, the main one last and with nothing unsaved, and removes the working
+    ''' folder, so that a test starts as the program does.
     ''' </summary>
     Sub CloseMain()
         ChangeProject = False
-        For Each Window As MDIParent1 In Application.OpenForms.OfType(Of MDIParent1).ToList()
+        For Each Window As Form In Application.OpenForms.Cast(Of Form).OrderBy(Function(f) TypeOf f Is MDIParent1).ToList()
             Window.Close()
         Next
+        If Directory.Exists(WorkFolder()) Then Directory.Delete(WorkFolder(), True)
     End Sub
 
     ''' <summary>

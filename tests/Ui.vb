@@ -42,29 +42,24 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs Body while a timer answers each modal window once it shows: a file dialog takes the
-    ''' next of Files (Cancel once none is left), a message box the next of Answers (OK once none is
-    ''' left). Returns the message boxes' titles.
+    ''' Runs Body while a timer answers each modal window while it shows: a file dialog takes the next
+    ''' of Files (Cancel once none is left), a message box the next of Answers (OK once none is left).
+    ''' The answer is given again at each tick until the window closes, since one given while it
+    ''' still opens is lost. Returns the message boxes' titles.
     ''' </summary>
     Function Answering(ByVal Body As Action, Optional ByVal Files() As String = Nothing, Optional ByVal Answers() As DialogResult = Nothing) As List(Of String)
         Dim Titles As New List(Of String)
-        Dim Seen As New HashSet(Of Form)
+        Dim Given As New Dictionary(Of Form, Action)
         Dim FileQueue As New Queue(Of String)(If(Files, {}))
         Dim AnswerQueue As New Queue(Of DialogResult)(If(Answers, {}))
         Dim Tick As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler Tick.Tick, Sub()
+                                  For Each Closed As Form In Given.Keys.Where(Function(f) Not f.Visible).ToList()
+                                      Given.Remove(Closed)
+                                  Next
                                   For Each Modal As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal And f.Visible).ToList()
-                                      If Not Seen.Add(Modal) Then Continue For
-                                      If Modal.GetType().Name = "MessageBoxForm" Then
-                                          Titles.Add(Modal.Text)
-                                          Modal.DialogResult = If(AnswerQueue.Count > 0, AnswerQueue.Dequeue(), DialogResult.OK)
-                                      ElseIf FileQueue.Count = 0 Then
-                                          Modal.DialogResult = DialogResult.Cancel
-                                      Else
-                                          Dim Dialog As Object = Field(Modal, "owner")
-                                          CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = FileQueue.Dequeue()
-                                          CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
-                                      End If
+                                      If Not Given.ContainsKey(Modal) Then Given(Modal) = Answer(Modal, Titles, FileQueue, AnswerQueue)
+                                      Given(Modal)()
                                   Next
                               End Sub
         Tick.Start()
@@ -74,6 +69,26 @@ Module Ui
             Tick.Dispose()
         End Try
         Return Titles
+    End Function
+
+    Private Function Answer(ByVal Modal As Form, ByVal Titles As List(Of String), ByVal FileQueue As Queue(Of String), ByVal AnswerQueue As Queue(Of DialogResult)) As Action
+        If Modal.GetType().Name = "MessageBoxForm" Then
+            Titles.Add(Modal.Text)
+            Dim Result As DialogResult = If(AnswerQueue.Count > 0, AnswerQueue.Dequeue(), DialogResult.OK)
+            Return Sub() Modal.DialogResult = Result
+        ElseIf FileQueue.Count = 0 Then
+            Return Sub() Modal.DialogResult = DialogResult.Cancel
+        End If
+        ' Mono's dialog lists its folder with a thread that draws the pictures' thumbnails through the
+        ' UI thread, and closing it waits for that thread: answering it at once can lock both.
+        Dim Dialog As Object = Field(Modal, "owner")
+        Dim Name As String = FileQueue.Dequeue()
+        Dim Shown As Stopwatch = Stopwatch.StartNew()
+        Return Sub()
+                   If Shown.ElapsedMilliseconds < 500 Then Exit Sub
+                   CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = Name
+                   CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
+               End Sub
     End Function
 
     Private Function Field(ByVal Owner As Object, ByVal Name As String) As Object
