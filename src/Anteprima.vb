@@ -39,9 +39,11 @@ Public Class Anteprima
         Try
             ' RifAnteprima is 1-based, so 1 opens the first name in ArrImmagini. If anything
             ' fails, the preview has no background.
-            Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Val(RifAnteprima) - 1), FileMode.Open, FileAccess.Read)
+            Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Val(RifAnteprima) - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
                 Me.PictureBox1.Visible = True
-                IdxBitmap = ScaleImage(Image.FromStream(FStreamIdx), PictureBox1.Width, PictureBox1.Height)
+                IdxBitmap = ScaleImage(Sorgente, PictureBox1.Width, PictureBox1.Height)
+                ' A copy is kept where ScaleImage hands back the source, which needs its stream.
+                If IdxBitmap Is Sorgente Then IdxBitmap = New Bitmap(Sorgente)
                 PictureBox1.Image = IdxBitmap
                 ' This runs after the image is set because AutoSize resizes the box to fit it. For
                 ' example, (1014 - 388) / 2 = 313 centres it.
@@ -80,16 +82,18 @@ Public Class Anteprima
                     ' A missing or unreadable file skips this item only; the rest of the page
                     ' still draws.
                     Try
-                        Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Testo - 1), FileMode.Open, FileAccess.Read)
+                        Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Testo - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
                             ' Area coordinates are on a 768 x 1280 page and are scaled to the box.
                             ' For example, X 384 in a 388-wide box gives 194.
                             H = Me.PictureBox1.Height * Col(2) / 1280
                             W = Me.PictureBox1.Width * Col(3) / 768
 
-                            BmpIdx = ScaleImage(Image.FromStream(FStreamIdx), H, W)
+                            BmpIdx = ScaleImage(Sorgente, H, W)
                             XBMP = ((Col(0) * Me.PictureBox1.Width / 768) + ((H - BmpIdx.Width) / 2))
                             YBMP = ((Col(1) * Me.PictureBox1.Height / 1280) + ((W - BmpIdx.Height) / 2))
                             e.Graphics.DrawImage(BmpIdx, XBMP, YBMP)
+                            ' Where ScaleImage hands back the source itself, disposing it twice is harmless.
+                            BmpIdx.Dispose()
                         End Using
                     Catch
                     End Try
@@ -128,8 +132,10 @@ Public Class Anteprima
                         ColArea = Pagina(IdxAnteprima).DatiPage(i).Area.Split(",")
                         ' Labels on row 785 get a smaller regular font.
                         If ColArea(1) = 785 And Me.WindowState = FormWindowState.Maximized Then
+                            IdxFont.Dispose()
                             IdxFont = New Font("DIN Medium", 7, System.Drawing.FontStyle.Regular)
                         ElseIf ColArea(1) = 785 And Me.WindowState = FormWindowState.Normal Then
+                            IdxFont.Dispose()
                             IdxFont = New Font("DIN Medium", 5, System.Drawing.FontStyle.Regular)
                         End If
                         Testo1 = LanguageT(LanguageTouch).Message(Testo - 1)
@@ -149,6 +155,7 @@ Public Class Anteprima
                         RectIdx.Height = (Col(3) * Me.PictureBox1.Width / 768) + Extra
                         e.Graphics.DrawString(Testo1, IdxFont, Brushes.White, RectIdx, drawFormat)
                     End If
+                    IdxFont.Dispose()
 
                 Catch
                 End Try

@@ -49,10 +49,12 @@ Partial Public Class MDIParent1
 
             'Elimina tutti gli elementi selezionati dalla view. E' possibile eliminare un 
             'solo elemento alla volta!
+            If RegionTouch IsNot Nothing Then Array.ForEach(RegionTouch, Sub(r) r?.Dispose())
             ReDim RegionTouch(-1)
 
             WidthLine = 2
             ' The red pen replaces the white one, so Key areas get green and the frame gets red.
+            penna1.Dispose()
             penna1 = New Pen(Color.Red, 5)
 
             'Loop variabili 
@@ -98,6 +100,7 @@ Partial Public Class MDIParent1
             Me.LabelL1.Text = Language(LanguageSel).Message(688)
         ElseIf TypeSelect = "Image" Then
             ' An empty array here means clicks from the previous mode no longer hit anything.
+            If RegionTouch IsNot Nothing Then Array.ForEach(RegionTouch, Sub(r) r?.Dispose())
             ReDim RegionTouch(-1)
 
             For i = 0 To Pagina(IdxPagina).DatiPage.Count - 1
@@ -132,6 +135,7 @@ Partial Public Class MDIParent1
                         buttonPath.AddRectangle(rect)
                         ' Create a region from the graphics path.
                         RegionTouch(i) = New Region(buttonPath)
+                        buttonPath.Dispose()
 
                         Try
                             ' NRif is 1-based, hence the -1 into ArrImmagini. If the file is
@@ -140,20 +144,23 @@ Partial Public Class MDIParent1
                             fs = New FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(NumeroImage - 1), FileMode.Open, FileAccess.Read)
 
                             Using fs
-                                '// Imposta la tipologia dell'immagine
-                                'Usa funzione di resize immagine per mostrare anteprima
-                                Immagine = ScaleImage(Image.FromStream(fs), strArr1(2) * Me.PictureBox2.Width / 768, strArr1(3) * Me.PictureBox2.Height / 1280)
+                                Using Sorgente As Image = Image.FromStream(fs)
+                                    '// Imposta la tipologia dell'immagine
+                                    'Usa funzione di resize immagine per mostrare anteprima
+                                    Immagine = ScaleImage(Sorgente, strArr1(2) * Me.PictureBox2.Width / 768, strArr1(3) * Me.PictureBox2.Height / 1280)
 
-                                Anteprima = New Rectangle
-                                Anteprima.Width = Immagine.Width
-                                Anteprima.Height = Immagine.Height
-                                ' Centers the scaled image in its area. For example, an area 100
-                                ' wide with a 60-wide image gives X + 20.
-                                Anteprima.X = Valore_datocoordinateX + (Valore_datocoordinateW - Anteprima.Width) / 2
-                                Anteprima.Y = Valore_datocoordinateY + (Valore_datocoordinateH - Anteprima.Height) / 2
+                                    Anteprima = New Rectangle
+                                    Anteprima.Width = Immagine.Width
+                                    Anteprima.Height = Immagine.Height
+                                    ' Centers the scaled image in its area. For example, an area 100
+                                    ' wide with a 60-wide image gives X + 20.
+                                    Anteprima.X = Valore_datocoordinateX + (Valore_datocoordinateW - Anteprima.Width) / 2
+                                    Anteprima.Y = Valore_datocoordinateY + (Valore_datocoordinateH - Anteprima.Height) / 2
 
-                                e.Graphics.DrawImage(Immagine, Anteprima)
-
+                                    e.Graphics.DrawImage(Immagine, Anteprima)
+                                    ' Where ScaleImage hands back the source itself, disposing it twice is harmless.
+                                    Immagine.Dispose()
+                                End Using
                             End Using
                         Catch
                         End Try
@@ -163,7 +170,9 @@ Partial Public Class MDIParent1
                         If i = IdxCampo Then
                             If Pagina(IdxPagina).Info.Contains("Pagina Iniziale") Then
                                 'Immagine aziendale
-                                e.Graphics.DrawRectangle(New Pen(Color.Red, 8), rect)
+                                Using penna5 As New Pen(Color.Red, 8)
+                                    e.Graphics.DrawRectangle(penna5, rect)
+                                End Using
 
                                 'Ridisegno palinsesto della pagina
                                 For y = 0 To Pagina(IdxPagina).DatiPage.Count - 1
@@ -205,6 +214,7 @@ Partial Public Class MDIParent1
 
             'Elimina tutti gli elementi selezionati dalla view. E' possibile eliminare un 
             'solo elemento alla volta!
+            If RegionTouch IsNot Nothing Then Array.ForEach(RegionTouch, Sub(r) r?.Dispose())
             ReDim RegionTouch(-1)
 
             'Loop variabili 
@@ -231,6 +241,7 @@ Partial Public Class MDIParent1
                         buttonPath.AddRectangle(rect)
                         ' Create a region from the graphics path.
                         RegionTouch(i) = New Region(buttonPath)
+                        buttonPath.Dispose()
 
                         'Salva tutti gli elementi selezionati dalla view. E' possibile eliminare un 
                         'solo elemento alla volta!
@@ -264,6 +275,7 @@ Partial Public Class MDIParent1
                             buttonPath.AddRectangle(rect)
                             ' Create a region from the graphics path.
                             RegionTouch(i) = New Region(buttonPath)
+                            buttonPath.Dispose()
 
                             If i = IdxCampo Then
                                 'Disegno delle coordinate selezionate 
@@ -280,6 +292,10 @@ Partial Public Class MDIParent1
             'Disegna contorno palinsesto
             Me.LabelL1.Text = Language(LanguageSel).Message(697)
         End If
+        penna1.Dispose()
+        penna2.Dispose()
+        penna3.Dispose()
+        penna4.Dispose()
     End Sub
 #End Region
 

@@ -44,16 +44,18 @@ Partial Public Class MDIParent1
                 LabelWD.Text = ValueW
                 LabelHD.Text = ValueH
                 Try
-                    Using fs As New FileStream(AppPacth_CONFIG & "\Image" & "\" & ArrImmagini(NRif - 1), FileMode.Open, FileAccess.Read)
+                    Using fs As New FileStream(AppPacth_CONFIG & "\Image" & "\" & ArrImmagini(NRif - 1), FileMode.Open, FileAccess.Read), Immagine As Image = Image.FromStream(fs)
                         PictureBox1.Visible = True
-                        LabelW.Text = Image.FromStream(fs).Width
-                        LabelH.Text = Image.FromStream(fs).Height
-                        If Image.FromStream(fs).Width > PictureBox1.Width Or Image.FromStream(fs).Height > PictureBox1.Height Then
+                        LabelW.Text = Immagine.Width
+                        LabelH.Text = Immagine.Height
+                        If Immagine.Width > PictureBox1.Width Or Immagine.Height > PictureBox1.Height Then
                             PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
                         Else
                             PictureBox1.SizeMode = PictureBoxSizeMode.CenterImage
                         End If
-                        PictureBox1.Image = Image.FromStream(fs)
+                        ' The box gets a copy: the decoded image needs its stream, which closes here.
+                        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+                        PictureBox1.Image = New Bitmap(Immagine)
                         PictureBox1.Refresh()
                     End Using
                 Catch ex As Exception
@@ -329,7 +331,10 @@ Partial Public Class MDIParent1
         Return False
     End Function
 
-    Public Sub SalvaProgetto(ByVal Nome As Boolean)
+    ''' <summary>
+    ''' Zips the project; False when the Save As dialog is cancelled and no zip starts.
+    ''' </summary>
+    Public Function SalvaProgetto(ByVal Nome As Boolean) As Boolean
         Dim Bol As Boolean = True
         ' This comment is the value MenuApriProgetto_Click checks when opening.
         Zip.Comment = "WSW0269"
@@ -348,7 +353,7 @@ Partial Public Class MDIParent1
         ElseIf Nome = Bol Then
             Dim d = SaveFileDialog1.ShowDialog()
             If d = Windows.Forms.DialogResult.Cancel Then
-                Exit Sub
+                Return False
             End If
             For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
                 Dim nfold = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
@@ -370,7 +375,8 @@ Partial Public Class MDIParent1
             MenuSalva.Enabled = True
             MenuInviaUSB.Enabled = True
         End If
-    End Sub
+        Return True
+    End Function
 
     Private Sub Zip_ZipError(ByVal sender As Object, ByVal e As ZipLib.Zip.ErrorEventArgs) Handles Zip.ZipError
         ZipError = True
@@ -396,7 +402,8 @@ Partial Public Class MDIParent1
                 If d1 = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
-                SalvaProgetto(True)
+                ' A cancelled Save As dialog starts no zip, so there is nothing to wait for.
+                If Not SalvaProgetto(True) Then Exit Sub
                 ' CheckSaveProject waits for the zip to finish so that whatever follows, such as
                 ' an open, a new project or a USB copy, sees the written file.
                 ZipEnd = False
@@ -475,7 +482,7 @@ Partial Public Class MDIParent1
         LanguageRif = CInt(TastoLINGUAR(LanguageRif).Text) - 1
         TastoLINGUAR(LanguageRif).FlatStyle = System.Windows.Forms.FlatStyle.Standard
         TastoLINGUAR(LanguageRif).ForeColor = SystemColors.MenuHighlight
-        TastoLINGUAR(LanguageRif).Font = New Font(TastoLINGUAR(LanguageRif).Font.Name, TastoLINGUA(LanguageRif).Font.Size, FontStyle.Bold, TastoLINGUAR(LanguageRif).Font.Unit)
+        TastoLINGUAR(LanguageRif).Font = New Font(TastoLINGUAR(LanguageRif).Font.Name, TastoLINGUAR(LanguageRif).Font.Size, FontStyle.Bold, TastoLINGUAR(LanguageRif).Font.Unit)
         LabelLinguaR.Visible = True
         LabelLinguaR.Text = LanguageT(LanguageRif).NomeLingua
 

@@ -495,10 +495,12 @@ Partial Public Class MDIParent1
         End If
 
         myStream = CType(OpenFileDialog1.OpenFile(), IO.FileStream)
+        ' Only the stream's file name is used below.
+        myStream.Close()
 
         MyInfoPage = Pagina(IdxPagina).DatiPage(IdxCampo)
 
-        Using imageFile1 As New IO.FileStream(myStream.Name, IO.FileMode.Open, IO.FileAccess.Read)
+        Using imageFile1 As New IO.FileStream(myStream.Name, IO.FileMode.Open, IO.FileAccess.Read), Scelta As Image = Image.FromStream(imageFile1)
 
             ' Area is comma-separated and needs at least four fields; zero-based fields 2 and 3
             ' are the width and height, e.g. "10,20,800,480" gives 800 x 480.
@@ -509,9 +511,9 @@ Partial Public Class MDIParent1
             ' A "Base" (background) image must match the area exactly. Any other image may be up
             ' to four times the area on each side, e.g. area 100 x 50 accepts up to 400 x 200.
             If MyInfoPage.Tipo = "Base" Then
-                If Not (Image.FromStream(imageFile1).Width = AreaW) Or Not (Image.FromStream(imageFile1).Height = AreaH) Then
-                    LabelW.Text = CStr(Image.FromStream(imageFile1).Width)
-                    LabelH.Text = CStr(Image.FromStream(imageFile1).Height)
+                If Not (Scelta.Width = AreaW) Or Not (Scelta.Height = AreaH) Then
+                    LabelW.Text = CStr(Scelta.Width)
+                    LabelH.Text = CStr(Scelta.Height)
                     MsgBox("Error Size Background Image ", CType(MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MsgBoxStyle), _
                            "Error Background Image")
                     ' A rejected image is neither copied nor recorded. The jump only redisplays
@@ -519,10 +521,10 @@ Partial Public Class MDIParent1
                     GoTo Hop
                 End If
             Else
-                If Image.FromStream(imageFile1).Width > Val(AreaW) * 4 Or _
-                    Image.FromStream(imageFile1).Height > Val(AreaH) * 4 Then
-                    LabelW.Text = CStr(Image.FromStream(imageFile1).Width)
-                    LabelH.Text = CStr(Image.FromStream(imageFile1).Height)
+                If Scelta.Width > Val(AreaW) * 4 Or _
+                    Scelta.Height > Val(AreaH) * 4 Then
+                    LabelW.Text = CStr(Scelta.Width)
+                    LabelH.Text = CStr(Scelta.Height)
                     MsgBox("Error Size Image", CType(MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MsgBoxStyle), _
                            "Error Image")
                     GoTo Hop
@@ -580,19 +582,21 @@ Hop:
         ' whatever image it had.
         Try
             Using imageFile As New IO.FileStream(AppPacth_CONFIG & "\Image\" _
-                                                 & ArrImmagini(NRif - 1), IO.FileMode.Open, IO.FileAccess.Read)
+                                                 & ArrImmagini(NRif - 1), IO.FileMode.Open, IO.FileAccess.Read), Salvata As Image = Image.FromStream(imageFile)
                 ' Larger images are zoomed to fit the box; smaller ones are centred at native
                 ' size.
-                If Image.FromStream(imageFile).Width > PictureBox1.Width Or _
-                    Image.FromStream(imageFile).Height > PictureBox1.Height Then
+                If Salvata.Width > PictureBox1.Width Or _
+                    Salvata.Height > PictureBox1.Height Then
                     PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
                 Else
                     PictureBox1.SizeMode = PictureBoxSizeMode.CenterImage
                 End If
-                PictureBox1.Image = Image.FromStream(imageFile)
+                ' The box gets a copy: the decoded image needs its stream, which closes here.
+                If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+                PictureBox1.Image = New Bitmap(Salvata)
                 PictureBox1.Refresh()
-                LabelW.Text = CStr(Image.FromStream(imageFile).Width)
-                LabelH.Text = CStr(Image.FromStream(imageFile).Height)
+                LabelW.Text = CStr(Salvata.Width)
+                LabelH.Text = CStr(Salvata.Height)
             End Using
         Catch ex As IO.DirectoryNotFoundException
             LabelW.Text = CStr(0)
@@ -627,6 +631,7 @@ Hop:
         ' With no image recorded there is nothing to clear, and the list file is not touched.
         If ImageName = "" Then Exit Sub
         ArrImmagini(MyInfoPage.NRif - 1) = ""
+        ChangeProject = True
         Arr = Nothing
         StrUnCompres = Nothing
         myFullPathFile = Nothing

@@ -109,6 +109,7 @@ Partial Public Class MDIParent1
                     Else
                         PictureBox1.SizeMode = PictureBoxSizeMode.CenterImage
                     End If
+                    img.Dispose()
 
                 End Using
 
@@ -397,8 +398,13 @@ Partial Public Class MDIParent1
 
 
                 PictureBox2.Visible = True
-                ' The preview is scaled to fit within 330 by 530.
-                Dim memImage As Image = ScaleImage(Image.FromStream(stream), 330, 530)
+                ' The preview is scaled to fit within 330 by 530, into a copy where ScaleImage hands
+                ' back the source, which needs its stream. The source and the old preview are freed.
+                Dim Sorgente As Image = Image.FromStream(stream)
+                Dim memImage As Image = ScaleImage(Sorgente, 330, 530)
+                If memImage Is Sorgente Then memImage = New Bitmap(Sorgente)
+                Sorgente.Dispose()
+                If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
                 PictureBox2.Image = memImage
 
                 PictureBox2.Refresh()

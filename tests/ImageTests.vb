@@ -91,6 +91,7 @@ Public Class ImageTests
                    Assert.Equal("", ArrImmagini(0))
                    Assert.Contains("1;;", ConfigLines("ImmWSW0269.csv"))
                    Assert.Null(Window.PictureBox1.Image)
+                   Assert.True(ChangeProject)
                End Sub)
     End Sub
 

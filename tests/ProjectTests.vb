@@ -101,11 +101,7 @@ Public Class ProjectTests
     Public Sub ClosingAsksToSaveOnlyUnsavedChanges()
         Ui.Run(Sub()
                    Dim Window As MDIParent1 = NewProjectWindow()
-                   Window.ButtonM.PerformClick()
-                   Window.TastoLINGUA(0).PerformClick()
-                   Raise(Window.LabelLingua, "OnClick", EventArgs.Empty)
-                   Window.TextLingue.Text = "Lingua nuova"
-                   PressEnter(Window.TextLingue)
+                   RenameLanguage(Window, "Lingua nuova")
                    Dim Tpt As String = Path.Combine(TempFolder(), "Unsaved.tpt")
                    Assert.Equal({"Save Project"}, Answering(Sub() Window.Close(), {Tpt}))
                    Assert.Contains("0;Lingua nuova;", Entry(Tpt, "Config/MessWSW0269.csv"))
@@ -116,7 +112,23 @@ Public Class ProjectTests
                    Assert.True(Directory.Exists(WorkFolder()))
                    Assert.Empty(Answering(Sub() Window.Close()))
                    Assert.False(Directory.Exists(WorkFolder()))
+
+                   ' Cancelling the Save As dialog that the prompt opens drops the edit and goes on.
+                   Window = ShowMain()
+                   Window.MenuNuovoProgetto.PerformClick()
+                   RenameLanguage(Window, "Lingua persa")
+                   Assert.Equal({"Save Project"}, Answering(Sub() Window.MenuNuovoProgetto.PerformClick()))
+                   Assert.Equal("Italiano", LanguageT(0).NomeLingua)
+                   Assert.True(Window.GroupBox3.Visible)
                End Sub)
+    End Sub
+
+    Private Shared Sub RenameLanguage(ByVal Window As MDIParent1, ByVal Name As String)
+        Window.ButtonM.PerformClick()
+        Window.TastoLINGUA(0).PerformClick()
+        Raise(Window.LabelLingua, "OnClick", EventArgs.Empty)
+        Window.TextLingue.Text = Name
+        PressEnter(Window.TextLingue)
     End Sub
 
     <Fact>
