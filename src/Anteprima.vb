@@ -42,8 +42,6 @@ Public Class Anteprima
             Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Val(RifAnteprima) - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
                 Me.PictureBox1.Visible = True
                 IdxBitmap = ScaleImage(Sorgente, PictureBox1.Width, PictureBox1.Height)
-                ' A copy is kept where ScaleImage hands back the source, which needs its stream.
-                If IdxBitmap Is Sorgente Then IdxBitmap = New Bitmap(Sorgente)
                 PictureBox1.Image = IdxBitmap
                 ' This runs after the image is set because AutoSize resizes the box to fit it. For
                 ' example, (1014 - 388) / 2 = 313 centres it.
@@ -92,7 +90,6 @@ Public Class Anteprima
                             XBMP = ((Col(0) * Me.PictureBox1.Width / 768) + ((H - BmpIdx.Width) / 2))
                             YBMP = ((Col(1) * Me.PictureBox1.Height / 1280) + ((W - BmpIdx.Height) / 2))
                             e.Graphics.DrawImage(BmpIdx, XBMP, YBMP)
-                            ' Where ScaleImage hands back the source itself, disposing it twice is harmless.
                             BmpIdx.Dispose()
                         End Using
                     Catch

@@ -158,7 +158,6 @@ Partial Public Class MDIParent1
                                     Anteprima.Y = Valore_datocoordinateY + (Valore_datocoordinateH - Anteprima.Height) / 2
 
                                     e.Graphics.DrawImage(Immagine, Anteprima)
-                                    ' Where ScaleImage hands back the source itself, disposing it twice is harmless.
                                     Immagine.Dispose()
                                 End Using
                             End Using

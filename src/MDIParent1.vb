@@ -394,16 +394,12 @@ Partial Public Class MDIParent1
         Try
             ' RifAnteprima is 1-based, like NRif.
             Using stream As New FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(RifAnteprima - 1), _
-                FileMode.Open, FileAccess.Read)
+                FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(stream)
 
 
                 PictureBox2.Visible = True
-                ' The preview is scaled to fit within 330 by 530, into a copy where ScaleImage hands
-                ' back the source, which needs its stream. The source and the old preview are freed.
-                Dim Sorgente As Image = Image.FromStream(stream)
+                ' The preview is scaled to fit within 330 by 530; the old preview is freed.
                 Dim memImage As Image = ScaleImage(Sorgente, 330, 530)
-                If memImage Is Sorgente Then memImage = New Bitmap(Sorgente)
-                Sorgente.Dispose()
                 If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
                 PictureBox2.Image = memImage
 

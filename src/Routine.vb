@@ -504,9 +504,8 @@ Module Routine
         ' No need to stretch the image
         If (TargetHeight = OldImage.Height And _
          TargetWidth = OldImage.Width) Then
-            ' The same instance comes back here and a new Bitmap otherwise, so disposing the
-            ' result may dispose the input.
-            Return OldImage
+            ' A copy comes back, as in the other case, so callers may dispose the input.
+            Return New Bitmap(OldImage)
         End If
 
         Dim NewWidth As Integer
