@@ -827,7 +827,7 @@ Partial Class MDIParent1
         AddHandler Me.AboutToolStripMenuItem.Click, AddressOf Me.AboutToolStripMenuItem_Click
         AddHandler Me.ButtonI.Click, AddressOf Me.ButtonI_Click
         AddHandler Me.ButtonM.Click, AddressOf Me.ButtonM_Click
-        AddHandler Me.ButtonCM.Click, AddressOf Me.Button12_Click
+        AddHandler Me.ButtonCM.Click, AddressOf Me.ButtonCM_Click
         AddHandler Me.ButtonDM.Click, AddressOf Me.ButtonDM_Click
         AddHandler Me.LabelLingua.Click, AddressOf Me.LabelLingua_Click
         AddHandler Me.ButtonT1.Click, AddressOf Me.TastoLINGUA_Click

@@ -462,7 +462,7 @@ Partial Public Class MDIParent1
         GroupBox1.Text = ""
     End Sub
 
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonCM_Click(sender As Object, e As EventArgs)
         Dim StrUnCompres As String
         Dim PathImage As String
         Dim myStream As System.IO.FileStream
