@@ -84,7 +84,7 @@ Partial Public Class MDIParent1
 
     Private Sub TextLingue_KeyPress(sender As Object, e As KeyPressEventArgs) _
         Handles TextLingue.KeyPress
-        Dim Timer1 As Stopwatch
+        Dim SW As Stopwatch
 
         ' A linefeed keystroke is discarded, so only Enter (CR) commits the text.
         If e.KeyChar = ControlChars.Lf Then
@@ -96,14 +96,14 @@ Partial Public Class MDIParent1
             LabelLingua.Text = TextLingue.Text
             ChangeProject = True
             e.Handled = True
-            Timer1 = New Stopwatch
-            Timer1.Start()
+            SW = New Stopwatch
+            SW.Start()
 
             ' Waits about 100 ms while still pumping messages so the green confirmation colour
             ' gets painted. Other events, including further keys, run during this wait.
             Do
                 Application.DoEvents()
-            Loop Until Timer1.ElapsedMilliseconds >= 100
+            Loop Until SW.ElapsedMilliseconds >= 100
 
             TextLingue.BackColor = Color.White
             TextLingue.Visible = False
@@ -231,7 +231,7 @@ Partial Public Class MDIParent1
     Private Sub TextMessaggi_KeyPress(sender As Object, e As KeyPressEventArgs) _
         Handles TextMessaggi.KeyPress
         Dim NRif1 As Double
-        Dim Timer2 As Stopwatch
+        Dim SW As Stopwatch
 
         LabelL.Text = Language(LanguageSel).Message(681)
         LabelLingua.Visible = True
@@ -256,12 +256,12 @@ Partial Public Class MDIParent1
 
 
             End Select
-            Timer2 = New Stopwatch
-            Timer2.Start()
+            SW = New Stopwatch
+            SW.Start()
 
             Do
                 Application.DoEvents()
-            Loop Until Timer2.ElapsedMilliseconds >= 100
+            Loop Until SW.ElapsedMilliseconds >= 100
 
             TextMessaggi.BackColor = Color.White
 
@@ -286,7 +286,7 @@ Partial Public Class MDIParent1
     Private Sub TextInfo_KeyPress(sender As Object, e As KeyPressEventArgs) _
         Handles TextInfo.KeyPress
         Dim NRif1 As Double
-        Dim Timer2 As Stopwatch
+        Dim SW As Stopwatch
 
         LabelL.Text = Language(LanguageSel).Message(681)
         LabelLingua.Visible = True
@@ -303,11 +303,11 @@ Partial Public Class MDIParent1
             NRif1 = Val(Pagina(IdxPagina).DatiPage(IdxCampo).NRif)
             ' Info text is always kept in LanguageT, 50 slots after the message.
             LanguageT(LanguageTouch).Message(NRif1 - 1 + 50) = TextInfo.Text
-            Timer2 = New Stopwatch
-            Timer2.Start()
+            SW = New Stopwatch
+            SW.Start()
             Do
                 Application.DoEvents()
-            Loop Until Timer2.ElapsedMilliseconds >= 100
+            Loop Until SW.ElapsedMilliseconds >= 100
             TextInfo.BackColor = Color.White
 
         End If
