@@ -244,7 +244,7 @@ Partial Public Class MDIParent1
 
                         'Salva tutti gli elementi selezionati dalla view. E' possibile eliminare un 
                         'solo elemento alla volta!
-                        If IdxCampo = Offset Or IdxCampo = 11 Or IdxCampo = 12 Then
+                        If IdxCampo = 10 Or IdxCampo = 11 Or IdxCampo = 12 Then
                             'Disegno delle coordinate selezionate 
                             e.Graphics.DrawRectangle(penna3, rect)
                         Else

@@ -394,7 +394,7 @@ Partial Public Class MDIParent1
             ChangeProject = False
             If NewProject = True Then
                 Const Message As String = "... Unsaved Project ..."
-                Dim MsgBox1 As String = Message & Space(Offset) & vbNewLine & Space(2) & " Save new project ? "
+                Dim MsgBox1 As String = Message & Space(10) & vbNewLine & Space(2) & " Save new project ? "
                 Dim d1 As Byte = MsgBox(MsgBox1, MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Save Project")
                 NewProject = False
                 OpenProject = False
@@ -413,7 +413,7 @@ Partial Public Class MDIParent1
                 Loop Until ZipEnd = True Or ZipError = True
             ElseIf OpenProject = True Then
                 Const MessageM As String = "... Edited Project ..."
-                Dim MsgBox2 As String = MessageM & Space(Offset) & vbNewLine & Space(4) & " Save Project ? "
+                Dim MsgBox2 As String = MessageM & Space(10) & vbNewLine & Space(4) & " Save Project ? "
                 Dim d2 As Byte = MsgBox(MsgBox2, MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Save Project")
                 NewProject = False
                 OpenProject = False
