@@ -60,7 +60,6 @@ Public Class Anteprima
         Dim YBMP As Long = 0
         Dim Testo As String
         Dim Testo1 As String
-        Dim ArrArea As New ArrayList
         Dim ArrCaption As New ArrayList
         Dim IdxFont As Font = Nothing
         Dim drawFormat As New StringFormat

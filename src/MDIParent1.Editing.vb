@@ -366,7 +366,6 @@ Partial Public Class MDIParent1
     Private Sub SaveFileMessage()
         Dim PathMessage As String = ""
         Dim Nline() As String = Nothing
-        Dim Campi() As String = Nothing
         Dim Punteggia As String = ""
         Dim Ch As String = Nothing
         Dim i As Int32
@@ -512,9 +511,9 @@ Partial Public Class MDIParent1
             ' to four times the area on each side, e.g. area 100 x 50 accepts up to 400 x 200.
             If MyInfoPage.Tipo = "Base" Then
                 If Not (Scelta.Width = AreaW) Or Not (Scelta.Height = AreaH) Then
-                    LabelW.Text = CStr(Scelta.Width)
-                    LabelH.Text = CStr(Scelta.Height)
-                    MsgBox("Error Size Background Image ", CType(MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MsgBoxStyle), _
+                    LabelW.Text = Scelta.Width
+                    LabelH.Text = Scelta.Height
+                    MsgBox("Error Size Background Image ", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, _
                            "Error Background Image")
                     ' A rejected image is neither copied nor recorded. The jump only redisplays
                     ' the image already stored for the field.
@@ -523,9 +522,9 @@ Partial Public Class MDIParent1
             Else
                 If Scelta.Width > Val(AreaW) * 4 Or _
                     Scelta.Height > Val(AreaH) * 4 Then
-                    LabelW.Text = CStr(Scelta.Width)
-                    LabelH.Text = CStr(Scelta.Height)
-                    MsgBox("Error Size Image", CType(MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MsgBoxStyle), _
+                    LabelW.Text = Scelta.Width
+                    LabelH.Text = Scelta.Height
+                    MsgBox("Error Size Image", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, _
                            "Error Image")
                     GoTo Hop
                 End If
@@ -542,11 +541,6 @@ Partial Public Class MDIParent1
         ArrImmagini(MyInfoPage.NRif - 1) = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
 
         GroupBox1.Text = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
-
-
-        Arr = Nothing
-        StrUnCompres = Nothing
-        myFullPathFile = Nothing
 
         ' Fields with NRif above 200 are recorded in the background list; all others go in the
         ' image list.
@@ -595,19 +589,12 @@ Hop:
                 If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
                 PictureBox1.Image = New Bitmap(Salvata)
                 PictureBox1.Refresh()
-                LabelW.Text = CStr(Salvata.Width)
-                LabelH.Text = CStr(Salvata.Height)
+                LabelW.Text = Salvata.Width
+                LabelH.Text = Salvata.Height
             End Using
-        Catch ex As IO.DirectoryNotFoundException
-            LabelW.Text = CStr(0)
-            LabelH.Text = CStr(0)
-
-        Catch ex As IO.FileNotFoundException
-            LabelW.Text = CStr(0)
-            LabelH.Text = CStr(0)
         Catch ex As Exception
-            LabelW.Text = CStr(0)
-            LabelH.Text = CStr(0)
+            LabelW.Text = 0
+            LabelH.Text = 0
         End Try
         PictureBox2.Refresh()
 
@@ -632,9 +619,6 @@ Hop:
         If ImageName = "" Then Exit Sub
         ArrImmagini(MyInfoPage.NRif - 1) = ""
         ChangeProject = True
-        Arr = Nothing
-        StrUnCompres = Nothing
-        myFullPathFile = Nothing
         If MyInfoPage.NRif - 1 >= 200 Then
             StrUnCompres = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
         Else
@@ -653,8 +637,8 @@ Hop:
 
 
         PictureBox1.Image = Nothing
-        LabelW.Text = CStr(0)
-        LabelH.Text = CStr(0)
+        LabelW.Text = 0
+        LabelH.Text = 0
         PictureBox2.Refresh()
 
     End Sub

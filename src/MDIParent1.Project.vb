@@ -9,11 +9,10 @@ Partial Public Class MDIParent1
 
     Private Sub ViewImmage(ByVal e)
         TypeSelect = e.Node.Name
-        Dim nodeTag = e.Node.Tag
         ' The tag is comma-separated: page index, field index, 1-based reference number, X, Y, W,
         ' H. For Base, Image and Text nodes a seventh item follows: the ButtonDM flag for images,
         ' the font size for text.
-        Dim x = nodeTag.split(",")
+        Dim x = e.Node.Tag.split(",")
         IdxPagina = x(0)
         IdxCampo = x(1)
         ' TypeMessage is set before the Select because the Text branch uses it to choose between
@@ -252,8 +251,7 @@ Partial Public Class MDIParent1
 
     Public Sub Lingua_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         For x = 0 To tutte_lingue.Count - 1
-            Dim tt As ToolStripMenuItem = CType(tutte_lingue.Item(x), ToolStripMenuItem)
-            tt.Checked = False
+            tutte_lingue.Item(x).Checked = False
         Next
         ' sender is late-bound here, which works because Option Strict is Off.
         sender.checked = True
@@ -335,7 +333,6 @@ Partial Public Class MDIParent1
     ''' Zips the project; False when the Save As dialog is cancelled and no zip starts.
     ''' </summary>
     Public Function SalvaProgetto(ByVal Nome As Boolean) As Boolean
-        Dim Bol As Boolean = True
         ' This comment is the value MenuApriProgetto_Click checks when opening.
         Zip.Comment = "WSW0269"
         Zip.Password = "WSW0269"
@@ -350,7 +347,7 @@ Partial Public Class MDIParent1
             Next
             SaveFileMessage()
             Zip.ZipDir(DirSave & "\" & NomeProgetto & ".tpt", AppPacth_CONFIG)
-        ElseIf Nome = Bol Then
+        Else
             Dim d = SaveFileDialog1.ShowDialog()
             If d = Windows.Forms.DialogResult.Cancel Then
                 Return False
@@ -365,7 +362,6 @@ Partial Public Class MDIParent1
             Zip.ZipDir(SaveFileDialog1.FileName, AppPacth_CONFIG)
             ' The name and folder change only after zipping, so a later plain Save writes to the
             ' newly chosen file.
-            NomeProgetto = Nothing
             NomeProgetto = (Mid(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2))
             NomeProgetto = Mid(NomeProgetto, 1, InStr(NomeProgetto, ".", vbTextCompare) - 1)
             DirSave = (Mid(SaveFileDialog1.FileName, 1, SaveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar)))

@@ -75,7 +75,6 @@ Partial Public Class MDIParent1
 
         scwidth = My.Computer.Screen.WorkingArea.Width
         scheight = My.Computer.Screen.WorkingArea.Height
-        infomode = Nothing
 
         ' This only warns; loading goes on at any resolution.
         If scwidth < 1024 Or scheight < 700 Then

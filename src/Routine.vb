@@ -76,7 +76,6 @@ Module Routine
         Dim Split() As String = Nothing
         Dim strLine As String = Nothing
         Dim FileName As String = Nothing
-        Dim FileDir As String = Nothing
         Try
             Dim a, b As Integer
             Dim c As Byte
@@ -324,9 +323,7 @@ Module Routine
 
             ' Without the per-user ini the first menu language is applied.
             If Not File.Exists(strFilePath & "\" & My.Application.Info.ProductName & ".ini") Then
-                Dim li As ToolStripMenuItem
-                li = Variabili.tutte_lingue.Item(ItLingua)
-                MDIParent1.Lingua_Click(li, Nothing)
+                MDIParent1.Lingua_Click(Variabili.tutte_lingue.Item(ItLingua), Nothing)
             Else
                 Dim arrLanguage() As String
 
@@ -344,9 +341,7 @@ Module Routine
                             MDIParent1.Lingua_Click(li, Nothing)
                             Exit For
                         Else
-                            Dim IL As ToolStripMenuItem
-                            IL = Variabili.tutte_lingue.Item(ItLingua)
-                            MDIParent1.Lingua_Click(IL, Nothing)
+                            MDIParent1.Lingua_Click(Variabili.tutte_lingue.Item(ItLingua), Nothing)
                             Exit For
                         End If
                     End If
