@@ -366,7 +366,7 @@ Partial Public Class MDIParent1
     Private Sub SaveFileMessage()
         Dim PathMessage As String = ""
         Dim Nline() As String = Nothing
-        Dim Punteggia As String = ""
+        Dim Riga As String = ""
         Dim Ch As String = Nothing
         Dim i As Int32
         Dim j As Int32
@@ -378,30 +378,30 @@ Partial Public Class MDIParent1
         PathMessage = AppPacth_CONFIG & "\Config" & "\MessWSW0269.csv"
         ' The old contents are read only to keep the row count; every row is replaced below.
         Nline = IO.File.ReadAllLines(PathMessage, System.Text.Encoding.Default)
-        Punteggia = "0" & ";"
+        Riga = "0" & ";"
 
         For i = 0 To LanguageT.Count - 1
-            Punteggia = Punteggia & LanguageT(i).NomeLingua & ";"
+            Riga = Riga & LanguageT(i).NomeLingua & ";"
         Next
 
         ' The header row is "0;" followed by each language name and a trailing separator, e.g.
         ' "0;NameA;NameB;".
-        Nline(0) = Punteggia
+        Nline(0) = Riga
 
         For j = 1 To Nline.Count - 1
-            Punteggia = j & ";"
+            Riga = j & ";"
             For k = 0 To LanguageT.Count - 1
                 ' With two languages, row 3 becomes "3;msgA;msgB;", where msgA and msgB are
                 ' Message(2) of each language.
-                Punteggia = Punteggia & LanguageT(k).Message(j - 1) & ";"
+                Riga = Riga & LanguageT(k).Message(j - 1) & ";"
             Next
-            Nline(j) = Punteggia
+            Nline(j) = Riga
         Next
         IO.File.WriteAllLines(PathMessage, Nline, System.Text.Encoding.Default)
 
         PathMessage = AppPacth_CONFIG & "\Config" & "\ServWSW0269.csv"
         Nline = IO.File.ReadAllLines(PathMessage, System.Text.Encoding.Default)
-        Punteggia = "0" & ";"
+        Riga = "0" & ";"
         For l = 0 To LanguageS.Count - 1
 
             ' Unlike MessWSW0269.csv, the service file has no separator after its last column,
@@ -411,23 +411,23 @@ Partial Public Class MDIParent1
             Else
                 Ch = ";"
             End If
-            Punteggia = Punteggia & LanguageS(l).NomeLingua & Ch
+            Riga = Riga & LanguageS(l).NomeLingua & Ch
 
         Next
 
-        Nline(0) = Punteggia
+        Nline(0) = Riga
 
         For n = 1 To Nline.Count - 1
-            Punteggia = n & ";"
+            Riga = n & ";"
             For m = 0 To LanguageS.Count - 1
                 If m = LanguageS.Count - 1 Then
                     Ch = ""
                 Else
                     Ch = ";"
                 End If
-                Punteggia = Punteggia & LanguageS(m).Message(n - 1) & Ch
+                Riga = Riga & LanguageS(m).Message(n - 1) & Ch
             Next
-            Nline(n) = Punteggia
+            Nline(n) = Riga
         Next
         IO.File.WriteAllLines(PathMessage, Nline, System.Text.Encoding.Default)
 
@@ -462,12 +462,12 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub ButtonCM_Click(sender As Object, e As EventArgs)
-        Dim StrUnCompres As String
+        Dim FileLista As String
         Dim PathImage As String
         Dim myStream As System.IO.FileStream
         Dim ImageMapPath As String
         Dim MyFolder As System.Environment.SpecialFolder
-        Dim myFullPathFile() As String
+        Dim Colonne() As String
         Dim result As DialogResult
         Dim MyInfoPage As StructInfoPage
         Dim AreaW As String
@@ -545,21 +545,21 @@ Partial Public Class MDIParent1
         ' Fields with NRif above 200 are recorded in the background list; all others go in the
         ' image list.
         If MyInfoPage.NRif - 1 >= 200 Then
-            StrUnCompres = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
+            FileLista = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
         Else
-            StrUnCompres = AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
+            FileLista = AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
         End If
 
-        Arr = IO.File.ReadAllLines(StrUnCompres, System.Text.Encoding.Default)
+        Arr = IO.File.ReadAllLines(FileLista, System.Text.Encoding.Default)
 
         ' Row 0 is a header. The first column is compared numerically with NRif, and a matching
         ' row must have at least three columns because column 2 is written back.
         For IndexRow = 1 To Arr.Count - 1
-            myFullPathFile = Arr(IndexRow).Split(";")
-            If myFullPathFile(0) = Val(NRif) Then
+            Colonne = Arr(IndexRow).Split(";")
+            If Colonne(0) = Val(NRif) Then
                 TestImage = True
-                myFullPathFile(1) = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
-                Arr(IndexRow) = myFullPathFile(0) & ";" & myFullPathFile(1) & ";" & myFullPathFile(2)
+                Colonne(1) = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
+                Arr(IndexRow) = Colonne(0) & ";" & Colonne(1) & ";" & Colonne(2)
                 Exit For
             End If
 
@@ -569,7 +569,7 @@ Partial Public Class MDIParent1
             ReDim Preserve Arr(Arr.Count)
             Arr(Arr.Count - 1) = NRif & ";" & Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2) & ";"
         End If
-        IO.File.WriteAllLines(StrUnCompres, Arr, System.Text.Encoding.Default)
+        IO.File.WriteAllLines(FileLista, Arr, System.Text.Encoding.Default)
 
 Hop:
         ' If the stored image cannot be opened, the size labels show 0 x 0 and PictureBox1 keeps
@@ -606,11 +606,11 @@ Hop:
     ''' column. The copied file stays in the Image folder.
     ''' </summary>
     Private Sub ButtonDM_Click(sender As Object, e As EventArgs)
-        Dim StrUnCompres As String
+        Dim FileLista As String
         Dim Arr() As String
         Dim ImageName As String
         Dim MyInfoPage As StructInfoPage
-        Dim myFullPathFile() As String
+        Dim Colonne() As String
         Dim IndexFile As Integer
 
         MyInfoPage = Pagina(IdxPagina).DatiPage(IdxCampo)
@@ -620,20 +620,20 @@ Hop:
         ArrImmagini(MyInfoPage.NRif - 1) = ""
         ChangeProject = True
         If MyInfoPage.NRif - 1 >= 200 Then
-            StrUnCompres = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
+            FileLista = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
         Else
-            StrUnCompres = AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
+            FileLista = AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
         End If
-        Arr = IO.File.ReadAllLines(StrUnCompres, System.Text.Encoding.Default)
+        Arr = IO.File.ReadAllLines(FileLista, System.Text.Encoding.Default)
         ' If no row matches, the file is rewritten unchanged.
         For IndexFile = 1 To Arr.Count - 1
-            myFullPathFile = Arr(IndexFile).Split(";")
-            If myFullPathFile(0) = Val(NRif) Then
-                Arr(IndexFile) = myFullPathFile(0) & ";" & ";" & myFullPathFile(2)
+            Colonne = Arr(IndexFile).Split(";")
+            If Colonne(0) = Val(NRif) Then
+                Arr(IndexFile) = Colonne(0) & ";" & ";" & Colonne(2)
                 Exit For
             End If
         Next
-        IO.File.WriteAllLines(StrUnCompres, Arr, System.Text.Encoding.Default)
+        IO.File.WriteAllLines(FileLista, Arr, System.Text.Encoding.Default)
 
 
         PictureBox1.Image = Nothing

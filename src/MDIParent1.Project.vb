@@ -263,9 +263,9 @@ Partial Public Class MDIParent1
         aggiorna_lingua(LanguageSel)
         ' CurrentUserApplicationData ends in a version folder. Dropping the last segment keeps the
         ' .ini in the product folder, which every version shares.
-        Dim PP As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
-        PP = PP.Substring(0, PP.LastIndexOf(IO.Path.DirectorySeparatorChar))
-        My.Computer.FileSystem.WriteAllText(PP + "\" + My.Application.Info.ProductName + ".ini", LanguageSel, False)
+        Dim strFilePath As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
+        strFilePath = strFilePath.Substring(0, strFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar))
+        My.Computer.FileSystem.WriteAllText(strFilePath + "\" + My.Application.Info.ProductName + ".ini", LanguageSel, False)
 
     End Sub
 
@@ -287,13 +287,13 @@ Partial Public Class MDIParent1
         ' only if CheckSaveProject saved them.
         Dim DirSave_Ini As String = Nothing
         Dim DirSave_End As String = Nothing
-        Dim PatchCopy As Byte
+        Dim Risposta As Byte
         DirSave_Ini = DirSave & "\" & NomeProgetto & ".tpt"
         DirSave_End = PatchUnita & "\" & NomeProgetto & ".tpt"
         Try
             If File.Exists(DirSave_End) Then
-                PatchCopy = MsgBox("File already exist!Overwrite?", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Overwrite file")
-                If PatchCopy = MsgBoxResult.Cancel Then
+                Risposta = MsgBox("File already exist!Overwrite?", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Overwrite file")
+                If Risposta = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
             End If
@@ -309,16 +309,16 @@ Partial Public Class MDIParent1
     ''' effects, and the return value mirrors ConnectUSB.
     ''' </summary>
     Private Function SearchUSB() As Boolean
-        Dim lissist = My.Computer.FileSystem.Drives
+        Dim Dischi = My.Computer.FileSystem.Drives
         Dim tipo As IO.DriveType
         Dim Pronto As Boolean
         ConnectUSB = False
         PatchUnita = ""
-        For x = 0 To lissist.Count - 1
-            tipo = lissist(x).DriveType
-            Pronto = lissist(x).IsReady
+        For x = 0 To Dischi.Count - 1
+            tipo = Dischi(x).DriveType
+            Pronto = Dischi(x).IsReady
             If tipo = DriveType.Removable And Pronto = True Then
-                PatchUnita = lissist(x).Name
+                PatchUnita = Dischi(x).Name
                 ConnectUSB = True
                 Exit For
             End If
@@ -340,8 +340,8 @@ Partial Public Class MDIParent1
             ' Any file in the Image folder that ArrImmagini does not list is deleted from disk
             ' before zipping.
             For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
-                Dim nfold = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
-                If Not ArrImmagini.Contains(nfold) Then
+                Dim NomeFile = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
+                If Not ArrImmagini.Contains(NomeFile) Then
                     File.Delete(x)
                 End If
             Next
@@ -353,8 +353,8 @@ Partial Public Class MDIParent1
                 Return False
             End If
             For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
-                Dim nfold = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
-                If Not ArrImmagini.Contains(nfold) Then
+                Dim NomeFile = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
+                If Not ArrImmagini.Contains(NomeFile) Then
                     File.Delete(x)
                 End If
             Next
