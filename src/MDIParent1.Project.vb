@@ -201,10 +201,10 @@ Partial Public Class MDIParent1
         If z = "WSW0269" Then
             ' The temporary folder is wiped so that files from a previous project do not mix with
             ' the one being extracted.
-            If Directory.Exists(DirIni & "\\ProgettoTMP") Then
-                Directory.Delete(DirIni & "\\ProgettoTMP", True)
+            If Directory.Exists(DirIni & "\ProgettoTMP") Then
+                Directory.Delete(DirIni & "\ProgettoTMP", True)
             End If
-            Zip.UnZipDir(FileProject, DirIni & "\\ProgettoTMP")
+            Zip.UnZipDir(FileProject, DirIni & "\ProgettoTMP")
             ' There is no timeout. The loop pumps messages until Zip_ZipEnd or Zip_ZipError sets
             ' its flag, so both flags must be reset before the unzip starts.
             Do

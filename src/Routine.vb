@@ -18,7 +18,7 @@ Module Routine
     ''' <summary>
     ''' Set once, when the module is first used, from DirIni at that time.
     ''' </summary>
-    Public PatchFile As Object = Variabili.DirIni & "\\ProgettoTMP\Config\" & FileConfig
+    Public PatchFile As Object = Variabili.DirIni & "\ProgettoTMP\Config\" & FileConfig
 
     ''' <summary>
     ''' One row of Tema.csv, an element of a page. Which fields are set depends on Tipo.
