@@ -58,8 +58,8 @@ Public Class Anteprima
         Dim H, W As Integer
         Dim XBMP As Long = 0
         Dim YBMP As Long = 0
+        Dim Rif As String
         Dim Testo As String
-        Dim Testo1 As String
         Dim ArrCaption As New ArrayList
         Dim IdxFont As Font = Nothing
         Dim drawFormat As New StringFormat
@@ -70,16 +70,16 @@ Public Class Anteprima
 
             If Pagina(IdxAnteprima).DatiPage(i).Tipo = "Image" Then
 
-                Testo = Pagina(IdxAnteprima).DatiPage(i).NRif
+                Rif = Pagina(IdxAnteprima).DatiPage(i).NRif
 
                 Col = Pagina(IdxAnteprima).DatiPage(i).Area.Split(",")
                 'Immagine In LINGUA
-                If (NRif = Testo And Pagina(IdxAnteprima).DatiPage(i).Disegna1 = "True") _
+                If (NRif = Rif And Pagina(IdxAnteprima).DatiPage(i).Disegna1 = "True") _
                     Or Pagina(IdxAnteprima).DatiPage(i).Disegna1 <> "True" Then
                     ' A missing or unreadable file skips this item only; the rest of the page
                     ' still draws.
                     Try
-                        Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Testo - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
+                        Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Rif - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
                             ' Area coordinates are on a 768 x 1280 page and are scaled to the box.
                             ' For example, X 384 in a 388-wide box gives 194.
                             H = Me.PictureBox1.Height * Col(2) / 1280
@@ -99,13 +99,13 @@ Public Class Anteprima
                 Try
                     drawFormat.Alignment = StringAlignment.Center
                     drawFormat.LineAlignment = StringAlignment.Center
-                    Testo = Pagina(IdxAnteprima).DatiPage(i).NRifMes
+                    Rif = Pagina(IdxAnteprima).DatiPage(i).NRifMes
 
                     ' With no message reference, the raw NRif is shown instead of translated text.
-                    If Testo = Nothing Then
+                    If Rif = Nothing Then
                         Extra = 0
                         IdxFont = New Font("DIN Medium", 8, System.Drawing.FontStyle.Bold)
-                        Testo1 = Pagina(IdxAnteprima).DatiPage(i).NRif
+                        Testo = Pagina(IdxAnteprima).DatiPage(i).NRif
                     ElseIf Pagina(IdxAnteprima).DatiPage(i).Info.Contains("Manutenzione") Then
                         ' Maintenance labels use LanguageS and get 5 extra pixels of height.
                         Extra = 5
@@ -116,7 +116,7 @@ Public Class Anteprima
                         End If
 
                         ' NRifMes is 1-based in the message table.
-                        Testo1 = LanguageS(LanguageTouch).Message(Testo - 1)
+                        Testo = LanguageS(LanguageTouch).Message(Rif - 1)
                     Else
                         Extra = 0
                         If Me.WindowState = FormWindowState.Maximized Then
@@ -134,7 +134,7 @@ Public Class Anteprima
                             IdxFont.Dispose()
                             IdxFont = New Font("DIN Medium", 5, System.Drawing.FontStyle.Regular)
                         End If
-                        Testo1 = LanguageT(LanguageTouch).Message(Testo - 1)
+                        Testo = LanguageT(LanguageTouch).Message(Rif - 1)
                     End If
 
                     ' Only the first label for each distinct Area string is drawn; later ones with
@@ -149,7 +149,7 @@ Public Class Anteprima
                         RectIdx.Y = (Col(1) * Me.PictureBox1.Height / 1280)
                         RectIdx.Width = (Col(2) * Me.PictureBox1.Width / 768)
                         RectIdx.Height = (Col(3) * Me.PictureBox1.Width / 768) + Extra
-                        e.Graphics.DrawString(Testo1, IdxFont, Brushes.White, RectIdx, drawFormat)
+                        e.Graphics.DrawString(Testo, IdxFont, Brushes.White, RectIdx, drawFormat)
                     End If
                     IdxFont.Dispose()
 

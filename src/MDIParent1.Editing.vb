@@ -475,7 +475,7 @@ Partial Public Class MDIParent1
         Dim IndexRow As Integer
         Dim ArrInfoImage() As String
         Dim Arr() As String
-        Dim TestImage As Boolean = False
+        Dim RigaTrovata As Boolean = False
 
         TreeView1.Focus()
         MyFolder = System.Environment.SpecialFolder.Personal
@@ -517,7 +517,7 @@ Partial Public Class MDIParent1
                            "Error Background Image")
                     ' A rejected image is neither copied nor recorded. The jump only redisplays
                     ' the image already stored for the field.
-                    GoTo Hop
+                    GoTo MostraSalvata
                 End If
             Else
                 If Scelta.Width > Val(AreaW) * 4 Or _
@@ -526,7 +526,7 @@ Partial Public Class MDIParent1
                     LabelH.Text = Scelta.Height
                     MsgBox("Error Size Image", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, _
                            "Error Image")
-                    GoTo Hop
+                    GoTo MostraSalvata
                 End If
 
             End If
@@ -557,7 +557,7 @@ Partial Public Class MDIParent1
         For IndexRow = 1 To Arr.Count - 1
             Colonne = Arr(IndexRow).Split(";")
             If Colonne(0) = Val(NRif) Then
-                TestImage = True
+                RigaTrovata = True
                 Colonne(1) = Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
                 Arr(IndexRow) = Colonne(0) & ";" & Colonne(1) & ";" & Colonne(2)
                 Exit For
@@ -565,13 +565,13 @@ Partial Public Class MDIParent1
 
         Next
         ' When no row matches, a new row is appended with an empty third column.
-        If TestImage = False Then
+        If RigaTrovata = False Then
             ReDim Preserve Arr(Arr.Count)
             Arr(Arr.Count - 1) = NRif & ";" & Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2) & ";"
         End If
         IO.File.WriteAllLines(FileLista, Arr, System.Text.Encoding.Default)
 
-Hop:
+MostraSalvata:
         ' If the stored image cannot be opened, the size labels show 0 x 0 and PictureBox1 keeps
         ' whatever image it had.
         Try

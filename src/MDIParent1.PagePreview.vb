@@ -39,7 +39,7 @@ Partial Public Class MDIParent1
         Dim NumeroImage As String
         Dim fs As System.IO.FileStream
         Dim Immagine As Image
-        Dim Anteprima As New Rectangle
+        Dim RectImmagine As New Rectangle
         Dim y As Byte
 
         ' The match is case-sensitive. Any other value draws nothing and leaves RegionTouch as it
@@ -149,15 +149,15 @@ Partial Public Class MDIParent1
                                     'Usa funzione di resize immagine per mostrare anteprima
                                     Immagine = ScaleImage(Sorgente, strArr1(2) * Me.PictureBox2.Width / 768, strArr1(3) * Me.PictureBox2.Height / 1280)
 
-                                    Anteprima = New Rectangle
-                                    Anteprima.Width = Immagine.Width
-                                    Anteprima.Height = Immagine.Height
+                                    RectImmagine = New Rectangle
+                                    RectImmagine.Width = Immagine.Width
+                                    RectImmagine.Height = Immagine.Height
                                     ' Centers the scaled image in its area. For example, an area 100
                                     ' wide with a 60-wide image gives X + 20.
-                                    Anteprima.X = Valore_datocoordinateX + (Valore_datocoordinateW - Anteprima.Width) / 2
-                                    Anteprima.Y = Valore_datocoordinateY + (Valore_datocoordinateH - Anteprima.Height) / 2
+                                    RectImmagine.X = Valore_datocoordinateX + (Valore_datocoordinateW - RectImmagine.Width) / 2
+                                    RectImmagine.Y = Valore_datocoordinateY + (Valore_datocoordinateH - RectImmagine.Height) / 2
 
-                                    e.Graphics.DrawImage(Immagine, Anteprima)
+                                    e.Graphics.DrawImage(Immagine, RectImmagine)
                                     Immagine.Dispose()
                                 End Using
                             End Using
@@ -316,7 +316,7 @@ Partial Public Class MDIParent1
                 ' reflect the new IdxCampo.
                 PictureBox2.Refresh()
                 'Rimane sempre sul campo immagine scelto in precedenza
-                DrawingAnteprima()
+                SelezionaCampo()
                 Exit For
             End If
         Next
@@ -328,7 +328,7 @@ Partial Public Class MDIParent1
     ''' Finds the tree node whose Tag is "page,field" matching IdxPagina and IdxCampo and selects
     ''' it. Only nodes three levels deep are searched.
     ''' </summary>
-    Private Sub DrawingAnteprima()
+    Private Sub SelezionaCampo()
         Dim arrPath As Array
         Dim e As System.Windows.Forms.TreeViewCancelEventArgs
         For Each nodeCampo As System.Windows.Forms.TreeNode In TreeView1.Nodes
