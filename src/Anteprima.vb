@@ -39,7 +39,7 @@ Public Class Anteprima
         Try
             ' RifAnteprima is 1-based, so 1 opens the first name in ArrImmagini. If anything
             ' fails, the preview has no background.
-            Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Val(RifAnteprima) - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
+            Using FStreamIdx As New System.IO.FileStream(AppPath_CONFIG & "\Image\" & ArrImmagini(Val(RifAnteprima) - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
                 Me.PictureBox1.Visible = True
                 IdxBitmap = ScaleImage(Sorgente, PictureBox1.Width, PictureBox1.Height)
                 PictureBox1.Image = IdxBitmap
@@ -79,7 +79,7 @@ Public Class Anteprima
                     ' A missing or unreadable file skips this item only; the rest of the page
                     ' still draws.
                     Try
-                        Using FStreamIdx As New System.IO.FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(Rif - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
+                        Using FStreamIdx As New System.IO.FileStream(AppPath_CONFIG & "\Image\" & ArrImmagini(Rif - 1), FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(FStreamIdx)
                             ' Area coordinates are on a 768 x 1280 page and are scaled to the box.
                             ' For example, X 384 in a 388-wide box gives 194.
                             H = Me.PictureBox1.Height * Col(2) / 1280

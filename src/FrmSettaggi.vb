@@ -8,7 +8,7 @@ Imports System.IO
 Public Class FrmSettaggi
 
     Private Sub FrmSettaggi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim Righe() As String = File.ReadAllLines(Routine.PatchFile)
+        Dim Righe() As String = File.ReadAllLines(Routine.PathFile)
 
         Me.Text = Language(LanguageSel).Message(699)
         LabelTempo.Text = Language(LanguageSel).Message(700)
@@ -54,7 +54,7 @@ Public Class FrmSettaggi
     End Function
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        File.WriteAllLines(Routine.PatchFile, {NumericTempo.Value.ToString(), NumericLingua.Value.ToString(), Flags(FlowPagina), CheckOpzione.Checked.ToString(), Flags(FlowBandiere)})
+        File.WriteAllLines(Routine.PathFile, {NumericTempo.Value.ToString(), NumericLingua.Value.ToString(), Flags(FlowPagina), CheckOpzione.Checked.ToString(), Flags(FlowBandiere)})
         ChangeProject = True
         Me.Close()
     End Sub

@@ -375,7 +375,7 @@ Partial Public Class MDIParent1
         Dim n As Int32
         Dim m As Int32
 
-        PathMessage = AppPacth_CONFIG & "\Config" & "\MessWSW0269.csv"
+        PathMessage = AppPath_CONFIG & "\Config" & "\MessWSW0269.csv"
         ' The old contents are read only to keep the row count; every row is replaced below.
         Nline = IO.File.ReadAllLines(PathMessage, System.Text.Encoding.Default)
         Riga = "0" & ";"
@@ -399,7 +399,7 @@ Partial Public Class MDIParent1
         Next
         IO.File.WriteAllLines(PathMessage, Nline, System.Text.Encoding.Default)
 
-        PathMessage = AppPacth_CONFIG & "\Config" & "\ServWSW0269.csv"
+        PathMessage = AppPath_CONFIG & "\Config" & "\ServWSW0269.csv"
         Nline = IO.File.ReadAllLines(PathMessage, System.Text.Encoding.Default)
         Riga = "0" & ";"
         For l = 0 To LanguageS.Count - 1
@@ -532,7 +532,7 @@ Partial Public Class MDIParent1
             End If
         End Using
         ChangeProject = True
-        PathImage = AppPacth_CONFIG & "\Image\"
+        PathImage = AppPath_CONFIG & "\Image\"
 
         ' Copying overwrites any file of the same name already in the Image folder.
         System.IO.File.Copy(myStream.Name, PathImage & Mid(myStream.Name, myStream.Name.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1), True)
@@ -545,9 +545,9 @@ Partial Public Class MDIParent1
         ' Fields with NRif above 200 are recorded in the background list; all others go in the
         ' image list.
         If MyInfoPage.NRif - 1 >= 200 Then
-            FileLista = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
+            FileLista = AppPath_CONFIG & "\Config\BackWSW0269.csv"
         Else
-            FileLista = AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
+            FileLista = AppPath_CONFIG & "\Config\ImmWSW0269.csv"
         End If
 
         Arr = IO.File.ReadAllLines(FileLista, System.Text.Encoding.Default)
@@ -575,7 +575,7 @@ MostraSalvata:
         ' If the stored image cannot be opened, the size labels show 0 x 0 and PictureBox1 keeps
         ' whatever image it had.
         Try
-            Using imageFile As New IO.FileStream(AppPacth_CONFIG & "\Image\" _
+            Using imageFile As New IO.FileStream(AppPath_CONFIG & "\Image\" _
                                                  & ArrImmagini(NRif - 1), IO.FileMode.Open, IO.FileAccess.Read), Salvata As Image = Image.FromStream(imageFile)
                 ' Larger images are zoomed to fit the box; smaller ones are centred at native
                 ' size.
@@ -620,9 +620,9 @@ MostraSalvata:
         ArrImmagini(MyInfoPage.NRif - 1) = ""
         ChangeProject = True
         If MyInfoPage.NRif - 1 >= 200 Then
-            FileLista = AppPacth_CONFIG & "\Config\BackWSW0269.csv"
+            FileLista = AppPath_CONFIG & "\Config\BackWSW0269.csv"
         Else
-            FileLista = AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
+            FileLista = AppPath_CONFIG & "\Config\ImmWSW0269.csv"
         End If
         Arr = IO.File.ReadAllLines(FileLista, System.Text.Encoding.Default)
         ' If no row matches, the file is rewritten unchanged.

@@ -141,7 +141,7 @@ Partial Public Class MDIParent1
                             ' NRif is 1-based, hence the -1 into ArrImmagini. If the file is
                             ' missing or can't be decoded, the empty Catch skips the preview only.
                             ' The region and outline below are still created.
-                            fs = New FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(NumeroImage - 1), FileMode.Open, FileAccess.Read)
+                            fs = New FileStream(AppPath_CONFIG & "\Image\" & ArrImmagini(NumeroImage - 1), FileMode.Open, FileAccess.Read)
 
                             Using fs
                                 Using Sorgente As Image = Image.FromStream(fs)

@@ -43,7 +43,7 @@ Partial Public Class MDIParent1
                 LabelWD.Text = ValueW
                 LabelHD.Text = ValueH
                 Try
-                    Using fs As New FileStream(AppPacth_CONFIG & "\Image" & "\" & ArrImmagini(NRif - 1), FileMode.Open, FileAccess.Read), Immagine As Image = Image.FromStream(fs)
+                    Using fs As New FileStream(AppPath_CONFIG & "\Image" & "\" & ArrImmagini(NRif - 1), FileMode.Open, FileAccess.Read), Immagine As Image = Image.FromStream(fs)
                         PictureBox1.Visible = True
                         LabelW.Text = Immagine.Width
                         LabelH.Text = Immagine.Height
@@ -289,7 +289,7 @@ Partial Public Class MDIParent1
         Dim DirSave_End As String = Nothing
         Dim Risposta As Byte
         DirSave_Ini = DirSave & "\" & NomeProgetto & ".tpt"
-        DirSave_End = PatchUnita & "\" & NomeProgetto & ".tpt"
+        DirSave_End = PathUnita & "\" & NomeProgetto & ".tpt"
         Try
             If File.Exists(DirSave_End) Then
                 Risposta = MsgBox("File already exist!Overwrite?", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Overwrite file")
@@ -305,7 +305,7 @@ Partial Public Class MDIParent1
     End Sub
 
     ''' <summary>
-    ''' The first removable drive that is ready is used. ConnectUSB and PatchUnita are set as side
+    ''' The first removable drive that is ready is used. ConnectUSB and PathUnita are set as side
     ''' effects, and the return value mirrors ConnectUSB.
     ''' </summary>
     Private Function SearchUSB() As Boolean
@@ -313,12 +313,12 @@ Partial Public Class MDIParent1
         Dim tipo As IO.DriveType
         Dim Pronto As Boolean
         ConnectUSB = False
-        PatchUnita = ""
+        PathUnita = ""
         For x = 0 To Dischi.Count - 1
             tipo = Dischi(x).DriveType
             Pronto = Dischi(x).IsReady
             If tipo = DriveType.Removable And Pronto = True Then
-                PatchUnita = Dischi(x).Name
+                PathUnita = Dischi(x).Name
                 ConnectUSB = True
                 Exit For
             End If
@@ -339,27 +339,27 @@ Partial Public Class MDIParent1
         If Nome = False Then
             ' Any file in the Image folder that ArrImmagini does not list is deleted from disk
             ' before zipping.
-            For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
+            For Each x In Directory.GetFiles(AppPath_CONFIG & "\Image")
                 Dim NomeFile = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
                 If Not ArrImmagini.Contains(NomeFile) Then
                     File.Delete(x)
                 End If
             Next
             SaveFileMessage()
-            Zip.ZipDir(DirSave & "\" & NomeProgetto & ".tpt", AppPacth_CONFIG)
+            Zip.ZipDir(DirSave & "\" & NomeProgetto & ".tpt", AppPath_CONFIG)
         Else
             Dim d = SaveFileDialog1.ShowDialog()
             If d = Windows.Forms.DialogResult.Cancel Then
                 Return False
             End If
-            For Each x In Directory.GetFiles(AppPacth_CONFIG & "\Image")
+            For Each x In Directory.GetFiles(AppPath_CONFIG & "\Image")
                 Dim NomeFile = Mid(x, x.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2)
                 If Not ArrImmagini.Contains(NomeFile) Then
                     File.Delete(x)
                 End If
             Next
             SaveFileMessage()
-            Zip.ZipDir(SaveFileDialog1.FileName, AppPacth_CONFIG)
+            Zip.ZipDir(SaveFileDialog1.FileName, AppPath_CONFIG)
             ' The name and folder change only after zipping, so a later plain Save writes to the
             ' newly chosen file.
             NomeProgetto = (Mid(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2))

@@ -51,10 +51,10 @@ Partial Public Class MDIParent1
         ' the working folder.
         CheckSaveProject()
 
-        If Directory.Exists(AppPacth_CONFIG) Then
+        If Directory.Exists(AppPath_CONFIG) Then
             ' Recursive delete removes every temporary working file, including the page images
             ' under "\Image\".
-            Directory.Delete(AppPacth_CONFIG, True)
+            Directory.Delete(AppPath_CONFIG, True)
         End If
 
 
@@ -97,7 +97,7 @@ Partial Public Class MDIParent1
             Try
 
                 ' NRif is 1-based, so page 1 reads ArrImmagini(0).
-                Using stream As New FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(NRif - 1), _
+                Using stream As New FileStream(AppPath_CONFIG & "\Image\" & ArrImmagini(NRif - 1), _
                   FileMode.Open, FileAccess.Read)
                     Dim img As Image = Image.FromStream(stream)
 
@@ -392,7 +392,7 @@ Partial Public Class MDIParent1
 
         Try
             ' RifAnteprima is 1-based, like NRif.
-            Using stream As New FileStream(AppPacth_CONFIG & "\Image\" & ArrImmagini(RifAnteprima - 1), _
+            Using stream As New FileStream(AppPath_CONFIG & "\Image\" & ArrImmagini(RifAnteprima - 1), _
                 FileMode.Open, FileAccess.Read), Sorgente As Image = Image.FromStream(stream)
 
 

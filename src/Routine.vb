@@ -18,7 +18,7 @@ Module Routine
     ''' <summary>
     ''' Set once, when the module is first used, from DirIni at that time.
     ''' </summary>
-    Public PatchFile As Object = Variabili.DirIni & "\ProgettoTMP\Config\" & FileConfig
+    Public PathFile As Object = Variabili.DirIni & "\ProgettoTMP\Config\" & FileConfig
 
     ''' <summary>
     ''' One row of Tema.csv, an element of a page. Which fields are set depends on Tipo.
@@ -63,16 +63,16 @@ Module Routine
         Dim Message() As String
     End Structure
 
-    Sub OpenFileCONFIG(ByVal Project_New As Object, Optional ByVal NewPacth As Object = "")
+    Sub OpenFileCONFIG(ByVal Project_New As Object, Optional ByVal NewPath As Object = "")
         If Project_New = True Then
-            Variabili.AppPacth_CONFIG = Variabili.DirIni & "\DEFAULT"
+            Variabili.AppPath_CONFIG = Variabili.DirIni & "\DEFAULT"
             Variabili.NomeProgetto = "NuovoProgetto"
         Else
-            Variabili.AppPacth_CONFIG = Variabili.DirIni & "\ProgettoTMP"
+            Variabili.AppPath_CONFIG = Variabili.DirIni & "\ProgettoTMP"
         End If
 
         Dim Param() As String = Nothing
-        Dim PatchFile As String = Nothing
+        Dim PathFile As String = Nothing
         Dim Split() As String = Nothing
         Dim strLine As String = Nothing
         Dim FileName As String = Nothing
@@ -80,8 +80,8 @@ Module Routine
             Dim a, b As Integer
             Dim c As Byte
             'Imposta ARRAY IMMAGINI
-            PatchFile = Variabili.AppPacth_CONFIG & "\Config\ImmWSW0269.csv"
-            Param = System.IO.File.ReadAllLines(PatchFile, System.Text.Encoding.Default)
+            PathFile = Variabili.AppPath_CONFIG & "\Config\ImmWSW0269.csv"
+            Param = System.IO.File.ReadAllLines(PathFile, System.Text.Encoding.Default)
             For a = 1 To Param.Count - 1
                 Split = Param(a).Split(";")
                 ' Row 0 is a header. Column 0 is a 1-based id converted implicitly; a non-numeric
@@ -89,8 +89,8 @@ Module Routine
                 ArrImmagini(Split(0) - 1) = Split(1)
             Next
             'Imposta ARRAY Background
-            PatchFile = Variabili.AppPacth_CONFIG & "\Config\BackWSW0269.csv"
-            Param = System.IO.File.ReadAllLines(PatchFile, System.Text.Encoding.Default)
+            PathFile = Variabili.AppPath_CONFIG & "\Config\BackWSW0269.csv"
+            Param = System.IO.File.ReadAllLines(PathFile, System.Text.Encoding.Default)
             For a = 1 To Param.Count - 1
                 Split = Param(a).Split(";")
                 ' Backgrounds go into the same array as images, so an id present in both files
@@ -98,8 +98,8 @@ Module Routine
                 ArrImmagini(Split(0) - 1) = Split(1)
             Next
             'Imposta MESSAGGI MENU
-            PatchFile = Variabili.AppPacth_CONFIG & "\Config\MessWSW0269.csv"
-            Param = System.IO.File.ReadAllLines(PatchFile, System.Text.Encoding.Default)
+            PathFile = Variabili.AppPath_CONFIG & "\Config\MessWSW0269.csv"
+            Param = System.IO.File.ReadAllLines(PathFile, System.Text.Encoding.Default)
             Split = Param(0).Split(";")
             ' Column 0 is the key and the last column is not read, so a header "ID;IT;EN;" gives
             ' two languages. Message gets one slot per data row, and row a goes to Message(a - 1).
@@ -115,8 +115,8 @@ Module Routine
                 Next
             Next
             'Imposta MESSAGGI SERVICE
-            PatchFile = Variabili.AppPacth_CONFIG & "\Config\ServWSW0269.csv"
-            Param = System.IO.File.ReadAllLines(PatchFile, System.Text.Encoding.Default)
+            PathFile = Variabili.AppPath_CONFIG & "\Config\ServWSW0269.csv"
+            Param = System.IO.File.ReadAllLines(PathFile, System.Text.Encoding.Default)
             Split = Param(0).Split(";")
             ' Here every column after the first is a language, including the last.
             For c = 1 To Split.Length - 1
@@ -143,20 +143,20 @@ Module Routine
             Directory.CreateDirectory(Variabili.DirIni & "\ProgettoTMP\Config")
             Directory.CreateDirectory(Variabili.DirIni & "\ProgettoTMP\Image")
 
-            For Each strLine In System.IO.Directory.GetFiles(Variabili.AppPacth_CONFIG & "\Config")
+            For Each strLine In System.IO.Directory.GetFiles(Variabili.AppPath_CONFIG & "\Config")
                 ' Mid is 1-based while LastIndexOf is 0-based, so the name keeps its leading
                 ' backslash: for "C:\D\a.csv" LastIndexOf gives 4 and Mid(…, 5) gives "\a.csv".
                 ' That is why no separator is added before FileName in the copy target.
                 FileName = Mid(strLine, strLine.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 File.Copy(strLine, Variabili.DirIni & "\ProgettoTMP\Config" & FileName, True)
             Next
-            For Each strLine In System.IO.Directory.GetFiles(Variabili.AppPacth_CONFIG & "\Image")
+            For Each strLine In System.IO.Directory.GetFiles(Variabili.AppPath_CONFIG & "\Image")
                 FileName = Mid(strLine, strLine.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 File.Copy(strLine, Variabili.DirIni & "\ProgettoTMP\Image" & FileName, True)
             Next
 
             ' From here on the project is read from the copy in ProgettoTMP, not from DEFAULT.
-            Variabili.AppPacth_CONFIG = Variabili.DirIni & "\ProgettoTMP"
+            Variabili.AppPath_CONFIG = Variabili.DirIni & "\ProgettoTMP"
 
             'quando creo un nuovo progetto devo creare il file config.ini
             ' predisposto ad accogliere tutte le path di default del prdotto (immagini)
@@ -199,9 +199,9 @@ Module Routine
         Else
             'file _config.ini
             Try
-                ' Routine.PatchFile names the module field, because the local PatchFile shadows
+                ' Routine.PathFile names the module field, because the local PathFile shadows
                 ' it. The lines read are not used; the read only tests whether Config.ini exists.
-                Dim Config() As String = System.IO.File.ReadAllLines(Routine.PatchFile)
+                Dim Config() As String = System.IO.File.ReadAllLines(Routine.PathFile)
             Catch ex As FileNotFoundException
                 Dim DatoPage(4) As String
                 Dim num As Byte
@@ -239,7 +239,7 @@ Module Routine
 
     '--------------------- Pre-impostazioni ------------------------------------------------------------------------------------
     Sub ImpostaSTUCTURE()
-        Dim PatchFile As String = Application.StartupPath & "\Tema.csv"
+        Dim PathFile As String = Application.StartupPath & "\Tema.csv"
         Dim Param() As String = Nothing
         Dim Split() As String = Nothing
         Dim intPage As Integer = 0
@@ -251,7 +251,7 @@ Module Routine
             Dim SplitLingue() As String
             'definizione struttura dati e lettura file WIZARD
 
-            Param = System.IO.File.ReadAllLines(PatchFile, System.Text.Encoding.Default)
+            Param = System.IO.File.ReadAllLines(PathFile, System.Text.Encoding.Default)
             For b = 1 To Param.Count - 1
                 Split = Param(b).Split(";")
                 NumPage = Split(0)
@@ -297,9 +297,9 @@ Module Routine
 
             Next
             'lettura delle lingue x il setup
-            PatchFile = Application.StartupPath & "\Language.csv"
+            PathFile = Application.StartupPath & "\Language.csv"
 
-            Param = System.IO.File.ReadAllLines(PatchFile, System.Text.Encoding.Default)
+            Param = System.IO.File.ReadAllLines(PathFile, System.Text.Encoding.Default)
             SplitLingue = Param(0).Split(";")
             For Num = 1 To SplitLingue.Count - 1
                 ReDim Preserve Language(Num - 1)

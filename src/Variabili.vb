@@ -4,7 +4,7 @@
 Module Variabili
     ' The program's folder: Tema.csv, Language.csv, DEFAULT and the working folder ProgettoTMP.
     Public DirIni As String = Application.StartupPath
-    Public AppPacth_CONFIG As String
+    Public AppPath_CONFIG As String
     Public NomeProgetto As String
     Public FileProject As String
     Public DirSave As String
@@ -27,7 +27,7 @@ Module Variabili
     Public ZipEnd As Boolean
     Public ZipError As Boolean
     Public ConnectUSB As Boolean
-    Public PatchUnita As String
+    Public PathUnita As String
     Public RegionTouch() As Region
     Public NSizeFont As Single
 End Module
