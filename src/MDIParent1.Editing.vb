@@ -443,7 +443,7 @@ Partial Public Class MDIParent1
         ButtonM.Font = New Font(ButtonM.Font.Name, ButtonM.Font.Size, FontStyle.Regular, _
                                 ButtonM.Font.Unit)
         TypeFunction = "Image"
-        PopolaTreewiew(TypeFunction)
+        PopolaTreeview(TypeFunction)
         LabelMessaggi.Visible = False
         LabelMessaggi.BackColor = Color.Black
         PanelLingue.Visible = False

@@ -7,7 +7,7 @@ Imports ZipLib
 Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
-    Private Sub ViewImmage(ByVal e)
+    Private Sub ViewImage(ByVal e)
         TypeSelect = e.Node.Name
         ' The tag is comma-separated: page index, field index, 1-based reference number, X, Y, W,
         ' H. For Base, Image and Text nodes a seventh item follows: the ButtonDM flag for images,
@@ -151,7 +151,7 @@ Partial Public Class MDIParent1
     Private Sub MenuNuovoProgetto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.BackgroundImage = Nothing
         CheckSaveProject()
-        DisableComponenet()
+        DisableComponents()
         PanelAnimation.Visible = True
         ' Messages are pumped for 350 ms so the animation panel is painted before the blocking
         ' load starts.
@@ -185,7 +185,7 @@ Partial Public Class MDIParent1
             Exit Sub
         End If
         FileProject = OpenFileDialog2.FileName
-        DisableComponenet()
+        DisableComponents()
         PanelAnimation.Visible = True
         PictureBox1.Visible = False
         PictureBox1.Image = Nothing
@@ -259,7 +259,7 @@ Partial Public Class MDIParent1
         If TypeFunction = Nothing Then
             TypeFunction = "Image"
         End If
-        PopolaTreewiew(TypeFunction)
+        PopolaTreeview(TypeFunction)
         aggiorna_lingua(LanguageSel)
         ' CurrentUserApplicationData ends in a version folder. Dropping the last segment keeps the
         ' .ini in the product folder, which every version shares.
@@ -367,7 +367,7 @@ Partial Public Class MDIParent1
             DirSave = (Mid(SaveFileDialog1.FileName, 1, SaveFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar)))
             ChangeProject = False
             NewProject = False
-            PopolaTreewiew(TypeFunction)
+            PopolaTreeview(TypeFunction)
             MenuSalva.Enabled = True
             MenuInviaUSB.Enabled = True
         End If
@@ -437,7 +437,7 @@ Partial Public Class MDIParent1
         ButtonI.ForeColor = SystemColors.ControlText
         ButtonI.Font = New Font(ButtonI.Font.Name, ButtonI.Font.Size, FontStyle.Regular, ButtonI.Font.Unit)
         TypeFunction = "Message"
-        PopolaTreewiew(TypeFunction)
+        PopolaTreeview(TypeFunction)
         PictureBox1.Visible = False
         PictureBox2.Visible = False
         ButtonA.Visible = False

@@ -66,8 +66,8 @@ Partial Public Class MDIParent1
         Me.Text = My.Application.Info.AssemblyName
 
 
-        DisableComponenet()
-        ImpostaSTUCTURE()
+        DisableComponents()
+        ImpostaSTRUCTURE()
 
         'Controllo il size dello scree
         Dim scwidth, scheight As Integer
@@ -295,7 +295,7 @@ Partial Public Class MDIParent1
             PictureBox2.Visible = True
 
             ViewAnteprima()
-            ViewImmage(e)
+            ViewImage(e)
 
         Else
             NodoBaseSel = e.Node.Text
@@ -340,7 +340,7 @@ Partial Public Class MDIParent1
 
     End Sub
 
-    Private Sub DisableComponenet()
+    Private Sub DisableComponents()
 
         GroupBox2.Visible = False
         GroupBox1.Visible = False

@@ -167,7 +167,7 @@ Module Routine
             Dim NewPag As String = Nothing
             Dim NewImg As String = Nothing
 
-            ' Requires ImpostaSTUCTURE to have filled Pagina. One "False" is added per Image
+            ' Requires ImpostaSTRUCTURE to have filled Pagina. One "False" is added per Image
             ' element of page 1; with none, NewPag stays Nothing and reading its Length throws.
             For ciclo = 0 To Pagina(0).DatiPage.Count - 1
                 If Pagina(0).DatiPage(ciclo).Tipo = "Image" Then
@@ -238,7 +238,7 @@ Module Routine
     End Sub
 
     '--------------------- Pre-impostazioni ------------------------------------------------------------------------------------
-    Sub ImpostaSTUCTURE()
+    Sub ImpostaSTRUCTURE()
         Dim PathFile As String = Application.StartupPath & "\Tema.csv"
         Dim Param() As String = Nothing
         Dim Split() As String = Nothing
@@ -377,7 +377,7 @@ Module Routine
         Return Voci
     End Function
 
-    Sub PopolaTreewiew(ByVal TypeFunction As Object)
+    Sub PopolaTreeview(ByVal TypeFunction As Object)
 
 
         '----------------------------------------------------ATTRIBUTI DI NOD E TAG
